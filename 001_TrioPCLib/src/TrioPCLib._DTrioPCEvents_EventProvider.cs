@@ -4,7 +4,7 @@
  * the component's connection-point container. An add that finds no connection point looks it up
  * and creates the sink list; every add advises a fresh sink, records its cookie and lists it. Each
  * remove finds the first sink whose slot for that event equals the handler, unadvises it and drops
- * it. When the last sink goes, the connection point is released and both fields go back to null,
+ * it. When the last sink goes, the connection point is released (when it is a COM object) and both fields go back to null,
  * so the next add starts the lookup again.
  */
 namespace TrioPCLib {
@@ -143,7 +143,7 @@ namespace TrioPCLib {
                                 // with sinks [A for OnMessage, B for OnProgress], removing A sees
                                 // count 2 and stops at the break above. Removing B afterwards sees
                                 // count 1 and arrives here.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 // Nulling both fields returns the provider to its just-constructed
                                 // state, so the next add runs Init and looks up the connection
                                 // point again.
@@ -217,7 +217,7 @@ namespace TrioPCLib {
                                 }
                                 // The release is done by whichever remove takes out the final
                                 // sink, whatever event that sink was registered for.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -284,10 +284,10 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                // ReleaseComObject lowers the reference count of the runtime
+                                // ReleaseComObject, for a COM connection point only, lowers the reference count of the runtime
                                 // callable wrapper. The field is nulled next so this provider does
                                 // not use the released wrapper again.
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -354,7 +354,7 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -421,7 +421,7 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -488,7 +488,7 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -555,7 +555,7 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -620,7 +620,7 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -685,7 +685,7 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 // Leaves the do-while at once. Without this break the loop would
@@ -753,7 +753,7 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -821,7 +821,7 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 this.m_aEventSinkHelpers = null;
                                 break;
@@ -885,7 +885,7 @@ namespace TrioPCLib {
                                 if ((count > 1)) {
                                     break;
                                 }
-                                Marshal.ReleaseComObject(this.m_ConnectionPoint);
+                                if (Marshal.IsComObject(this.m_ConnectionPoint)) { Marshal.ReleaseComObject(this.m_ConnectionPoint); }
                                 this.m_ConnectionPoint = null;
                                 // After this, an add for any of the twelve events starts again
                                 // from Init.
