@@ -242,14 +242,12 @@ Public Class Form1
         openFileDialog1.Title = "Select File"
         openFileDialog1.Filter = "All Files (*.*)|*.*"
         openFileDialog1.RestoreDirectory = True
-        ' SetDestination still runs after Cancel, so a hand-edited destination is replaced by the
-        ' derived one.
         If (openFileDialog1.ShowDialog() = DialogResult.OK) Then
             TextBox_Source.Text = openFileDialog1.FileName
-        End If
 
-        'Set default destination
-        SetDestination()
+            'Set default destination
+            SetDestination()
+        End If
     End Sub
 
     Private Sub Button_Connect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button_Connect.Click

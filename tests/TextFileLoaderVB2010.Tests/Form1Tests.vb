@@ -67,6 +67,20 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub Browse_SetsTheSourceAndDerivesTheDestinationOnlyWhenAFileIsPicked()
+        Dim program As String = Path.Combine(folder, "program.bas")
+        Directory.CreateDirectory(folder)
+        File.WriteAllText(program, "PRINT 1")
+        Assert.Empty(Click(form, "Button_Browse", 0, program))
+        Assert.Equal(program, Find(Of TextBox)(form, "TextBox_Source").Text)
+        Assert.Equal("PROGRAM", Find(Of TextBox)(form, "TextBox_Destination").Text)
+
+        Find(Of TextBox)(form, "TextBox_Destination").Text = "MY_NAME"
+        Assert.Empty(Click(form, "Button_Browse", 0))
+        Assert.Equal("MY_NAME", Find(Of TextBox)(form, "TextBox_Destination").Text)
+    End Sub
+
+    <Fact>
     Public Sub Send_StoresEachFileOnTheController()
         Dim program As String = Path.Combine(folder, "program.bas")
         Dim data As String = Path.Combine(folder, "data.txt")

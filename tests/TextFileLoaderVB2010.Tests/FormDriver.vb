@@ -28,14 +28,18 @@ Friend Module FormDriver
     End Function
 
     ' Clicks the button or radio button and pumps messages until the expected number of message boxes has opened
-    ' (or 20 s have passed), closing each one and returning its text.
-    Function Click(form As Form, button As String, expected As Integer) As List(Of String)
+    ' (or 20 s have passed), closing each one and returning its text. A file dialog gets the path to pick typed
+    ' into its name box and Open clicked, or Cancel clicked when there is no path.
+    Function Click(form As Form, button As String, expected As Integer, Optional pick As String = Nothing) As List(Of String)
         Dim texts As New List(Of String)
         Dim timer As New Windows.Forms.Timer() With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
                 For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                    If open IsNot form Then
+                    If open.GetType().Name = "DialogForm" Then
+                        open.Controls.OfType(Of ComboBox)().First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = pick
+                        CType(If(pick Is Nothing, open.CancelButton, open.AcceptButton), Button).PerformClick()
+                    ElseIf open IsNot form Then
                         texts.Add(CStr(open.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(open)))
                         open.Close()
                     End If
