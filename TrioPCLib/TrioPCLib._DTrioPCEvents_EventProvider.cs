@@ -40,9 +40,8 @@ namespace TrioPCLib {
         private void Init() {
             // Ask for _DTrioPCEvents_Event connection point
             IConnectionPoint tmpConnectionPoint = null;
-            // The 16 bytes form the interface identifier requested from the container. The Guid
-            // byte-array constructor requires exactly 16 bytes and throws otherwise.
-            Guid tmpguid = new Guid(new byte[] { 102, 57, 147, 241, 176, 116, 211, 17, 138, 19, 0, 64, 51, 147, 178, 54 });
+            // The outgoing event interface's identifier, requested from the container.
+            Guid tmpguid = typeof(_DTrioPCEvents).GUID;
             // The ComTypes declaration returns no HRESULT, so a container that does not offer this
             // interface makes the call throw. In that case m_ConnectionPoint and the list keep
             // their previous values.
