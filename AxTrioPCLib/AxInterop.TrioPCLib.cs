@@ -36,60 +36,48 @@ namespace AxTrioPCLib {
         /// rather than this sink.
         /// </summary>
         public virtual void OnReceiveChannel5() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnReceiveChannel5(parent, e);
+            this.parent.RaiseOnOnReceiveChannel5(parent, new System.EventArgs());
         }
         public virtual void OnReceiveChannel6() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnReceiveChannel6(parent, e);
+            this.parent.RaiseOnOnReceiveChannel6(parent, new System.EventArgs());
         }
         public virtual void OnReceiveChannel7() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnReceiveChannel7(parent, e);
+            this.parent.RaiseOnOnReceiveChannel7(parent, new System.EventArgs());
         }
         public virtual void OnReceiveChannel9() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnReceiveChannel9(parent, e);
+            this.parent.RaiseOnOnReceiveChannel9(parent, new System.EventArgs());
         }
         public virtual void OnBufferOverrunChannel5() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnBufferOverrunChannel5(parent, e);
+            this.parent.RaiseOnOnBufferOverrunChannel5(parent, new System.EventArgs());
         }
         public virtual void OnBufferOverrunChannel6() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnBufferOverrunChannel6(parent, e);
+            this.parent.RaiseOnOnBufferOverrunChannel6(parent, new System.EventArgs());
         }
         public virtual void OnBufferOverrunChannel7() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnBufferOverrunChannel7(parent, e);
+            this.parent.RaiseOnOnBufferOverrunChannel7(parent, new System.EventArgs());
         }
         public virtual void OnBufferOverrunChannel9() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnBufferOverrunChannel9(parent, e);
+            this.parent.RaiseOnOnBufferOverrunChannel9(parent, new System.EventArgs());
         }
         public virtual void OnReceiveChannel0() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnReceiveChannel0(parent, e);
+            this.parent.RaiseOnOnReceiveChannel0(parent, new System.EventArgs());
         }
         public virtual void OnBufferOverrunChannel0() {
-            System.EventArgs e = new System.EventArgs();
-            this.parent.RaiseOnOnBufferOverrunChannel0(parent, e);
+            this.parent.RaiseOnOnBufferOverrunChannel0(parent, new System.EventArgs());
         }
         /// <summary>
         /// The COM arguments are copied into a new event object before raising, so handlers read
         /// description and percentage as fields; percentage arrives as a 16-bit short.
         /// </summary>
         public virtual void OnProgress(string description, short percentage) {
-            _DTrioPCEvents_OnProgressEvent e = new _DTrioPCEvents_OnProgressEvent(description, percentage);
-            this.parent.RaiseOnOnProgress(parent, e);
+            this.parent.RaiseOnOnProgress(parent, new _DTrioPCEvents_OnProgressEvent(description, percentage));
         }
         /// <summary>
         /// The message string is forwarded unchanged; a null from the control stays null in the
         /// event object.
         /// </summary>
         public virtual void OnMessage(string message) {
-            _DTrioPCEvents_OnMessageEvent e = new _DTrioPCEvents_OnMessageEvent(message);
-            this.parent.RaiseOnOnMessage(parent, e);
+            this.parent.RaiseOnOnMessage(parent, new _DTrioPCEvents_OnMessageEvent(message));
         }
     }
     public delegate void _DTrioPCEvents_OnMessageEventHandler(object sender, _DTrioPCEvents_OnMessageEvent e);
